@@ -1,0 +1,31 @@
+Public Class ResolveURL
+
+    Public Event Resolved(ByVal IP As String)
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
+    Private Sub btnResolve_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResolve.Click
+        Resolve()
+    End Sub
+
+    Private Sub Resolve()
+        Dim myIP As New IPFromHost
+
+        ' Handlers run before the form closes; the event fires for any text, including empty.
+        RaiseEvent Resolved(myIP.GetIP(txtURL.Text))
+        Me.Close()
+    End Sub
+
+    Private Sub txtURL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtURL.KeyPress
+        ' Chr(13) is Enter, so Enter acts like the Resolve button.
+        If e.KeyChar = Chr(13) Then
+            Resolve()
+        End If
+    End Sub
+End Class
