@@ -196,8 +196,7 @@ Public Class IPAddress
         URLResolution.ShowDialog()
     End Sub
     Private Sub mnuCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCopy.Click
-        ' sIP matches the boxes only after the IPAddress getter, setter or Reset last ran.
-        Clipboard.SetDataObject(sIP)
+        Clipboard.SetDataObject(Me.IPAddress)
     End Sub
     Private Sub mnuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaste.Click
         Dim d As IDataObject = Clipboard.GetDataObject

@@ -197,21 +197,22 @@ Public Class IPAddressTests
         Assert.Equal("127.0.0.1", ipControl.IPAddress)
     End Sub
 
-    'The copy items of the context menu
+    'The copy items of the context menu copy what the boxes show
     <Fact>
     Public Sub CopyCopyHostAndCutFillTheClipboard()
         Clipboard.Clear()
-        ipControl.IPAddress = "127.0.0.5"
-        Assert.True(WaitFor(Function() sLastHost = "127.0.0.5"))
-        ClickMenu("Copy Address")
-        Assert.Equal("127.0.0.5", Clipboard.GetText())
-
-        ipControl.IPAddress = "127.0.0.1"
+        ipControl.Refresh()
         Assert.True(WaitFor(Function() sLastHost = "Loopback"))
         ClickMenu("Copy Host")
         Assert.Equal("Loopback", Clipboard.GetText())
+
+        ipControl.Controls("Quad4").Focus()
+        TypeKeys("5")
+        ClickMenu("Copy Address")
+        Assert.Equal("127.0.0.5", Clipboard.GetText())
+        TypeKeys(Chr(8) & "7")
         ClickMenu("Cut Address")
-        Assert.Equal("127.0.0.1", Clipboard.GetText())
+        Assert.Equal("127.0.0.7", Clipboard.GetText())
         Assert.Equal("0.0.0.0", ipControl.IPAddress)
     End Sub
 
