@@ -348,6 +348,8 @@ Public Class IPAddress
         Dim ipHost As New GetHost
 
         sHost = ipHost.Name(Me.IPAddress)
+        ' Keeping buHost lets the setter reuse this name when the same address is set again.
+        buHost = sHost
 
         bHasChanged = False
         ' GetHost runs on its own thread, so the final tooltip update is passed to the UI thread.
@@ -363,9 +365,6 @@ Public Class IPAddress
         IPToolTip.SetToolTip(Label1, sHost)
         IPToolTip.SetToolTip(Label2, sHost)
         IPToolTip.SetToolTip(Label3, sHost)
-
-        ' Keeping buHost lets the setter reuse this name when the same address is set again.
-        buHost = sHost
         RaiseEvent HostFound(sHost)
     End Sub
 

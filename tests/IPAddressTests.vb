@@ -135,7 +135,7 @@ Public Class IPAddressTests
         Assert.True(WaitFor(Function() sLastHost = "127.0.0.123"))
     End Sub
 
-    'Escape brings back the address from before the edit
+    'Escape brings back the address from before the edit, with its host name
     <Fact>
     Public Sub EscapeRestoresTheCommittedAddress()
         ipControl.IPAddress = "127.0.0.5"
@@ -145,6 +145,7 @@ Public Class IPAddressTests
         Assert.Equal("10.2.0.5", ipControl.IPAddress)
         TypeKeys(Chr(27))
         Assert.Equal("127.0.0.5", ipControl.IPAddress)
+        Assert.Equal("127.0.0.5", sLastHost)
     End Sub
 
     'A valid address is shown and its host looked up, again on Refresh
