@@ -146,6 +146,10 @@ Public Class IPAddress
         ValidateKeys(Quad4, e)
     End Sub
     Private Sub Quad4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Quad4.KeyPress
+        ' The key is validated first, so that an edit it starts cannot clear the host found by the
+        ' lookup that Enter starts below.
+        ValidateKeys(e)
+
         If e.KeyChar = "." Or e.KeyChar = Chr(13) Then
             RaiseEvent IPEntered()
         End If
@@ -158,8 +162,6 @@ Public Class IPAddress
             UpdateToolTip()
             GoToNextControl()
         End If
-
-        ValidateKeys(e)
     End Sub
 
     'Called when the text for any quad of the IP address has changed
