@@ -1,5 +1,5 @@
-'GetHost and IPFromHost, the lookups behind the control
-Public Class LookupTests
+'GetHost, the reverse lookup behind the control's host name
+Public Class GetHostTests
 
     'The reverse lookup gives the name, Loopback, or Unreachable for a malformed address
     <Fact>
@@ -8,12 +8,5 @@ Public Class LookupTests
         Assert.Equal("127.0.0.5", ipHost.Name("127.0.0.5"))
         Assert.Equal("Loopback", ipHost.Name("127.0.0.1"))
         Assert.Equal("Unreachable", ipHost.Name("300.0.0.1"))
-    End Sub
-
-    'The forward lookup gives the host's address
-    <Fact>
-    Public Sub IPFromHostGivesTheAddressOfTheHost()
-        Dim ipFind As New Global.IPAddress.IPFromHost
-        Assert.Equal("127.0.0.1", ipFind.GetIP("localhost"))
     End Sub
 End Class
