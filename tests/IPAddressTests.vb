@@ -78,20 +78,23 @@ Public Class IPAddressTests
         Next
     End Sub
 
-    'Opens Resolve From URL and, once the dialog shows, hands it to answer; closes it if it stays open
+    'Opens Resolve From URL and, once the dialog shows, types localhost into it and hands it to answer;
+    'closes it if it stays open
     Private Sub ResolveFromURL(ByVal answer As Action(Of Global.IPAddress.ResolveURL))
         Dim tmrDialog As New Timer With {.Interval = 50}
         Dim bAnswered As Boolean = False
         AddHandler tmrDialog.Tick, Sub()
                                        For Each frm As Form In Application.OpenForms
-                                           If TypeOf frm Is Global.IPAddress.ResolveURL AndAlso frm.Visible Then
+                                           Dim frmResolve As Global.IPAddress.ResolveURL = TryCast(frm, Global.IPAddress.ResolveURL)
+                                           If frmResolve IsNot Nothing AndAlso frmResolve.Visible Then
                                                If bAnswered Then
-                                                   frm.Close()
+                                                   frmResolve.Close()
                                                    Exit For
                                                End If
                                                bAnswered = True
-                                               AddHandler DirectCast(frm, Global.IPAddress.ResolveURL).Resolved, Sub(ByVal IP As String) sResolved = IP
-                                               answer(DirectCast(frm, Global.IPAddress.ResolveURL))
+                                               AddHandler frmResolve.Resolved, Sub(ByVal IP As String) sResolved = IP
+                                               frmResolve.Controls("txtURL").Text = "localhost"
+                                               answer(frmResolve)
                                                Exit For
                                            End If
                                        Next
@@ -236,10 +239,7 @@ Public Class IPAddressTests
     <Fact>
     Public Sub ResolveFromURLShowsTheResolvedAddress()
         ipControl.Reset()
-        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL)
-                           frmResolve.Controls("txtURL").Text = "localhost"
-                           DirectCast(frmResolve.Controls("btnResolve"), Button).PerformClick()
-                       End Sub)
+        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) DirectCast(frmResolve.Controls("btnResolve"), Button).PerformClick())
         Assert.Equal("127.0.0.1", sResolved)
         Assert.Equal("127.0.0.1", ipControl.IPAddress)
     End Sub
@@ -248,18 +248,12 @@ Public Class IPAddressTests
     <Fact>
     Public Sub ResolveURLTakesEnterAndCancelLeavesTheAddress()
         ipControl.Reset()
-        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL)
-                           frmResolve.Controls("txtURL").Text = "localhost"
-                           SendChar(frmResolve.Controls("txtURL"), Chr(13))
-                       End Sub)
+        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) SendChar(frmResolve.Controls("txtURL"), Chr(13)))
         Assert.Equal("127.0.0.1", ipControl.IPAddress)
 
         ipControl.Reset()
         sResolved = Nothing
-        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL)
-                           frmResolve.Controls("txtURL").Text = "localhost"
-                           DirectCast(frmResolve.Controls("btnCancel"), Button).PerformClick()
-                       End Sub)
+        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) DirectCast(frmResolve.Controls("btnCancel"), Button).PerformClick())
         Assert.Null(sResolved)
         Assert.Equal("0.0.0.0", ipControl.IPAddress)
     End Sub
