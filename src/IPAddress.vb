@@ -337,25 +337,31 @@ Public Class IPAddress
     End Sub
 
     Private Sub UpdateToolTip()
-        ' Each call starts a new thread for the lookup.
-        GetHostThread = New Thread(AddressOf GetHost)
-        GetHostThread.Start()
+        ' Each call clears the host name and starts a new thread for the lookup of the address the
+        ' boxes show now. Only the newest lookup keeps its result.
+        SyncLock Me
+            sHost = ""
+            GetHostThread = New Thread(AddressOf GetHost)
+            GetHostThread.Start(Me.IPAddress)
+        End SyncLock
+        SetToolTips()
     End Sub
 
-    Private Sub GetHost()
-        sHost = ""
-        SetToolTips()
-
-
+    Private Sub GetHost(ByVal sLookupIP As String)
         Dim ipHost As New GetHost
+        Dim sFound As String = ipHost.Name(sLookupIP)
 
-        sHost = ipHost.Name(Me.IPAddress)
-        ' Keeping buHost lets the setter reuse this name when the same address is set again.
-        buHost = sHost
+        SyncLock Me
+            If Thread.CurrentThread Is GetHostThread Then
+                sHost = sFound
+                ' Keeping buHost lets the setter reuse this name when the same address is set again.
+                buHost = sHost
 
-        bHasChanged = False
-        ' GetHost runs on its own thread, so the final tooltip update is passed to the UI thread.
-        Me.BeginInvoke(New dSetToolTips(AddressOf SetToolTips))
+                bHasChanged = False
+                ' GetHost runs on its own thread, so the tooltip update is passed to the UI thread.
+                Me.BeginInvoke(New dSetToolTips(AddressOf SetToolTips))
+            End If
+        End SyncLock
     End Sub
 
     Private Sub SetToolTips()

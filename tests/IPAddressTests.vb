@@ -8,6 +8,7 @@ Public Class IPAddressTests
     Private WithEvents ipControl As New Global.IPAddress.IPAddress
     Private txtNext As New TextBox
     Private sLastHost As String
+    Private bHostOffUIThread As Boolean
     Private sInvalid As String
     Private iChanged As Integer
     Private iEntered As Integer
@@ -31,6 +32,7 @@ Public Class IPAddressTests
     'Records the events of the control
     Private Sub ipControl_HostFound(ByVal strHost As String) Handles ipControl.HostFound
         sLastHost = strHost
+        bHostOffUIThread = bHostOffUIThread Or ipControl.InvokeRequired
     End Sub
     Private Sub ipControl_InvalidIP(ByVal Address As String) Handles ipControl.InvalidIP
         sInvalid = Address
@@ -151,13 +153,14 @@ Public Class IPAddressTests
         Assert.Equal("127.0.0.5", sLastHost)
     End Sub
 
-    'A valid address is shown and its host looked up, again on Refresh
+    'A valid address is shown and its host looked up on the UI thread, again on Refresh
     <Fact>
     Public Sub SettingTheAddressShowsItAndLooksUpItsHost()
         ipControl.IPAddress = "127.0.0.5"
         Assert.Equal("127", Quad(1))
         Assert.Equal("5", Quad(4))
         Assert.True(WaitFor(Function() sLastHost = "127.0.0.5"))
+        Assert.False(bHostOffUIThread)
         Assert.Equal("127.0.0.5", ipControl.UNC)
 
         sLastHost = Nothing
