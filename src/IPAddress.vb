@@ -13,10 +13,10 @@ Public Class IPAddress
     'Read-only UNC-name of host (for UNC style hostname resolution)
     Public ReadOnly Property UNC() As String
         Get
-            ' The lookup runs in the background, so this returns the tooltip as it stands before
-            ' the new name arrives.
+            ' Waits for the lookup in the background, so this returns the name of the address shown.
             If bHasChanged Then UpdateToolTip()
-            Return IPToolTip.GetToolTip(Me)
+            If Not GetHostThread Is Nothing Then GetHostThread.Join()
+            Return sHost
         End Get
     End Property
 
@@ -123,8 +123,8 @@ Public Class IPAddress
 
     Dim sIP As String = "127.0.0.1"
     Dim buIP As String = "127.0.0.1"
-    Dim sHost As String
-    Dim buHost As String
+    Dim sHost As String = ""
+    Dim buHost As String = ""
     Dim bHasChanged As Boolean = False
     Dim GetHostThread As Thread
 

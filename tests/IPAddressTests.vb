@@ -153,7 +153,8 @@ Public Class IPAddressTests
         Assert.Equal("127.0.0.5", sLastHost)
     End Sub
 
-    'A valid address is shown and its host looked up on the UI thread, again on Refresh
+    'A valid address is shown and its host looked up on the UI thread, again on Refresh and for UNC
+    'after an edit
     <Fact>
     Public Sub SettingTheAddressShowsItAndLooksUpItsHost()
         ipControl.IPAddress = "127.0.0.5"
@@ -166,6 +167,9 @@ Public Class IPAddressTests
         sLastHost = Nothing
         ipControl.Refresh()
         Assert.True(WaitFor(Function() sLastHost = "127.0.0.5"))
+        ipControl.Controls("Quad4").Focus()
+        TypeKeys("6")
+        Assert.Equal("127.0.0.6", ipControl.UNC)
     End Sub
 
     'An invalid address raises InvalidIP, throws and changes nothing
