@@ -16,9 +16,16 @@ Public Class ResolveURL
 
     Private Sub Resolve()
         Dim myIP As New IPFromHost
+        Dim sIP As String
 
-        ' Handlers run before the form closes; the event fires for any text, including empty.
-        RaiseEvent Resolved(myIP.GetIP(txtURL.Text))
+        ' Handlers run before the form closes; the event fires for any text that resolves, and a
+        ' name that does not resolve leaves the dialog open.
+        Try
+            sIP = myIP.GetIP(txtURL.Text)
+        Catch
+            Exit Sub
+        End Try
+        RaiseEvent Resolved(sIP)
         Me.Close()
     End Sub
 

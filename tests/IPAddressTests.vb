@@ -80,9 +80,9 @@ Public Class IPAddressTests
         Next
     End Sub
 
-    'Opens Resolve From URL and, once the dialog shows, types localhost into it and hands it to answer;
+    'Opens Resolve From URL and, once the dialog shows, types sURL into it and hands it to answer;
     'closes it if it stays open
-    Private Sub ResolveFromURL(ByVal answer As Action(Of Global.IPAddress.ResolveURL))
+    Private Sub ResolveFromURL(ByVal sURL As String, ByVal answer As Action(Of Global.IPAddress.ResolveURL))
         Dim tmrDialog As New Timer With {.Interval = 50}
         Dim bAnswered As Boolean = False
         AddHandler tmrDialog.Tick, Sub()
@@ -95,7 +95,7 @@ Public Class IPAddressTests
                                                End If
                                                bAnswered = True
                                                AddHandler frmResolve.Resolved, Sub(ByVal IP As String) sResolved = IP
-                                               frmResolve.Controls("txtURL").Text = "localhost"
+                                               frmResolve.Controls("txtURL").Text = sURL
                                                answer(frmResolve)
                                                Exit For
                                            End If
@@ -242,11 +242,16 @@ Public Class IPAddressTests
         Assert.Equal("127.0.0.7", ipControl.IPAddress)
     End Sub
 
-    'Resolve From URL shows the address of the host typed into the dialog
+    'Resolve From URL shows the address of the host typed into the dialog; a name that does not
+    'resolve changes nothing
     <Fact>
     Public Sub ResolveFromURLShowsTheResolvedAddress()
         ipControl.Reset()
-        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) DirectCast(frmResolve.Controls("btnResolve"), Button).PerformClick())
+        ResolveFromURL("a..b", Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) DirectCast(frmResolve.Controls("btnResolve"), Button).PerformClick())
+        Assert.Null(sResolved)
+        Assert.Equal("0.0.0.0", ipControl.IPAddress)
+
+        ResolveFromURL("localhost", Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) DirectCast(frmResolve.Controls("btnResolve"), Button).PerformClick())
         Assert.Equal("127.0.0.1", sResolved)
         Assert.Equal("127.0.0.1", ipControl.IPAddress)
     End Sub
@@ -255,12 +260,12 @@ Public Class IPAddressTests
     <Fact>
     Public Sub ResolveURLTakesEnterAndCancelLeavesTheAddress()
         ipControl.Reset()
-        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) SendChar(frmResolve.Controls("txtURL"), Chr(13)))
+        ResolveFromURL("localhost", Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) SendChar(frmResolve.Controls("txtURL"), Chr(13)))
         Assert.Equal("127.0.0.1", ipControl.IPAddress)
 
         ipControl.Reset()
         sResolved = Nothing
-        ResolveFromURL(Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) DirectCast(frmResolve.Controls("btnCancel"), Button).PerformClick())
+        ResolveFromURL("localhost", Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) DirectCast(frmResolve.Controls("btnCancel"), Button).PerformClick())
         Assert.Null(sResolved)
         Assert.Equal("0.0.0.0", ipControl.IPAddress)
     End Sub
