@@ -30,8 +30,7 @@ Public Class IPAddress
             Return sIP
         End Get
         Set(ByVal Value As String)
-            ' An invalid Value raises InvalidIP and throws from here, so a paste of non-address
-            ' text throws as well.
+            ' An invalid Value raises InvalidIP and throws from here.
             Dim sQuad(3) As String
 
             If IsIPAddress(Value, sQuad) Then
@@ -202,7 +201,11 @@ Public Class IPAddress
     End Sub
     Private Sub mnuPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPaste.Click
         Dim d As IDataObject = Clipboard.GetDataObject
-        If d.GetDataPresent(DataFormats.Text) Then Me.IPAddress = d.GetData(DataFormats.Text).ToString
+        ' Text that is not an address raises InvalidIP and leaves the address as it was.
+        Try
+            If d.GetDataPresent(DataFormats.Text) Then Me.IPAddress = d.GetData(DataFormats.Text).ToString
+        Catch
+        End Try
     End Sub
     Private Sub mnuCut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuCut.Click
         mnuCopy_Click(sender, e)
@@ -217,8 +220,12 @@ Public Class IPAddress
 
     'Called when the result of a resolve is returned
     Private Sub URLResolution_Resolved(ByVal IP As String) Handles URLResolution.Resolved
-        Me.IPAddress = IP
-        GoToNextControl()
+        ' A result that is not an IPv4 address raises InvalidIP and leaves the address as it was.
+        Try
+            Me.IPAddress = IP
+            GoToNextControl()
+        Catch
+        End Try
     End Sub
     'Epic function #1: Is given string an IP address
     'Returns true if string is ip

@@ -227,17 +227,16 @@ Public Class IPAddressTests
         Assert.Equal("0.0.0.0", ipControl.IPAddress)
     End Sub
 
-    'Paste Address takes only an address
+    'Paste Address takes only an address; other text raises InvalidIP
     <Fact>
-    Public Sub PasteShowsAValidAddressAndThrowsForOtherText()
+    Public Sub PasteShowsAValidAddressAndRefusesOtherText()
         Clipboard.SetText("127.0.0.7")
         ClickMenu("Paste Address")
         Assert.Equal("127.0.0.7", ipControl.IPAddress)
         Assert.True(WaitFor(Function() sLastHost = "127.0.0.7"))
 
         Clipboard.SetText("not an address")
-        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Sub() ClickMenu("Paste Address"))
-        Assert.Equal("IP Address", ex.Source)
+        ClickMenu("Paste Address")
         Assert.Equal("not an address", sInvalid)
         Assert.Equal("127.0.0.7", ipControl.IPAddress)
     End Sub
