@@ -149,12 +149,11 @@ Public Class IPAddress
         ' lookup that Enter starts below.
         ValidateKeys(e)
 
-        If e.KeyChar = "." Or e.KeyChar = Chr(13) Then
+        If e.KeyChar = "." Then
             RaiseEvent IPEntered()
         End If
 
-        ' Enter passes both tests, so IPEntered is raised twice for it. Only Enter commits buIP
-        ' and leaves the control.
+        ' Only Enter commits buIP and leaves the control.
         If e.KeyChar = Chr(13) Then
             buIP = Me.IPAddress
             RaiseEvent IPEntered()
