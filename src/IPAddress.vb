@@ -364,10 +364,25 @@ Public Class IPAddress
                 buHost = sHost
 
                 bHasChanged = False
-                ' GetHost runs on its own thread, so the tooltip update is passed to the UI thread.
-                Me.BeginInvoke(New dSetToolTips(AddressOf SetToolTips))
+                ' GetHost runs on its own thread, so the tooltip update is passed to the UI thread once
+                ' the control has a window handle; OnHandleCreated shows a name found before that.
+                If IsHandleCreated Then Me.BeginInvoke(New dSetToolTips(AddressOf SetToolTips))
             End If
         End SyncLock
+    End Sub
+
+    'Shows a host name that was found before the window handle existed
+    Protected Overrides Sub OnHandleCreated(ByVal e As System.EventArgs)
+        MyBase.OnHandleCreated(e)
+        If sHost <> "" Then SetToolTips()
+    End Sub
+
+    'Called as the window handle goes, so that a lookup still running passes no result to it
+    Protected Overrides Sub OnHandleDestroyed(ByVal e As System.EventArgs)
+        SyncLock Me
+            GetHostThread = Nothing
+        End SyncLock
+        MyBase.OnHandleDestroyed(e)
     End Sub
 
     Private Sub SetToolTips()

@@ -172,6 +172,28 @@ Public Class IPAddressTests
         Assert.Equal("127.0.0.6", ipControl.UNC)
     End Sub
 
+    'A host found before the form shows is passed on once it shows; closing the form while a lookup
+    'runs is safe
+    <Fact>
+    Public Sub LookupsBeforeShowingAndWhileClosingAreSafe()
+        Dim frmOther As New Form
+        Dim ipOther As New Global.IPAddress.IPAddress
+        Dim sOtherHost As String = Nothing
+        AddHandler ipOther.HostFound, Sub(ByVal strHost As String) sOtherHost = strHost
+        frmOther.Controls.Add(ipOther)
+        ipOther.IPAddress = "127.0.0.8"
+        Assert.Equal("127.0.0.8", ipOther.UNC)
+        frmOther.Show()
+        Assert.Equal("127.0.0.8", sOtherHost)
+
+        'Holding the control's lock keeps the lookup from passing on its result until the form is closed
+        SyncLock ipOther
+            ipOther.IPAddress = "127.0.0.9"
+            frmOther.Dispose()
+        End SyncLock
+        Assert.Equal("", ipOther.UNC)
+    End Sub
+
     'An invalid address raises InvalidIP, throws and changes nothing
     <Fact>
     Public Sub SettingAnInvalidAddressRaisesInvalidIPAndThrows()
