@@ -226,7 +226,7 @@ Public Class IPAddress
         Catch
         End Try
     End Sub
-    'Epic function #1: Is given string an IP address
+    'Is given string an IP address
     'Returns true if string is ip
     Private Function IsIPAddress(ByVal IP As String, ByRef sQuad() As String, Optional ByVal AllowError As Boolean = True) As Boolean
         Dim i As Integer
@@ -276,7 +276,7 @@ Public Class IPAddress
 
         Return bIsIP
     End Function
-    'Epic function #2: Handle textbox text change
+    'Handle textbox text change
     Private Sub QuadTextChanged(ByRef CurrentQuad As TextBox)
         ' Values over 255 clamp to 255. MaxLength is 3, so a third digit completes the box. An
         ' empty box becomes a selected "0", which the next digit replaces.
