@@ -154,7 +154,7 @@ Public Class IPAddress
         End If
 
         ' Only Enter commits buIP and leaves the control.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
             buIP = Me.IPAddress
             RaiseEvent IPEntered()
             UpdateToolTip()
@@ -307,9 +307,9 @@ Public Class IPAddress
         ' Only digits and backspace reach the box. Escape restores buIP, the last committed
         ' address.
         If e.KeyChar < "0" Or e.KeyChar > "9" Then
-            If Not e.KeyChar = Chr(8) Then
+            If Not e.KeyChar = Chr(Keys.Back) Then
                 e.Handled = True
-                If e.KeyChar = Chr(27) Then
+                If e.KeyChar = Chr(Keys.Escape) Then
                     Me.IPAddress = buIP
                     Quad1.Focus()
                     Quad1.SelectAll()
@@ -325,7 +325,7 @@ Public Class IPAddress
     End Sub
     Private Sub ValidateKeys(ByRef NextQuad As TextBox, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         ' "." and Enter move to the next box and never reach the text.
-        If e.KeyChar = "." Or e.KeyChar = Chr(13) Then
+        If e.KeyChar = "." Or e.KeyChar = Chr(Keys.Enter) Then
             NextQuad.Focus()
             NextQuad.SelectAll()
             e.Handled = True

@@ -30,8 +30,8 @@ Public Class ResolveURL
     End Sub
 
     Private Sub txtURL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtURL.KeyPress
-        ' Chr(13) is Enter, so Enter acts like the Resolve button.
-        If e.KeyChar = Chr(13) Then
+        ' Enter acts like the Resolve button.
+        If e.KeyChar = Chr(Keys.Enter) Then
             Resolve()
         End If
     End Sub

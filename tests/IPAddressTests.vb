@@ -117,13 +117,13 @@ Public Class IPAddressTests
         TypeKeys("300")
         Assert.Equal("255", Quad(2))
         Assert.Equal("Quad3", ipControl.ActiveControl.Name)
-        TypeKeys("5" & Chr(8))
+        TypeKeys("5" & Chr(Keys.Back))
         Assert.Equal("0", Quad(3))
         TypeKeys(".9")
         Assert.Equal("127.255.0.9", ipControl.IPAddress)
         Assert.Equal(0, iEntered)
 
-        TypeKeys(Chr(13))
+        TypeKeys(Chr(Keys.Enter))
         Assert.True(iEntered > 0)
         Assert.True(txtNext.Focused)
         Assert.True(WaitFor(Function() sLastHost = "127.255.0.9"))
@@ -148,7 +148,7 @@ Public Class IPAddressTests
         ipControl.Controls("Quad1").Focus()
         TypeKeys("10.2")
         Assert.Equal("10.2.0.5", ipControl.IPAddress)
-        TypeKeys(Chr(27))
+        TypeKeys(Chr(Keys.Escape))
         Assert.Equal("127.0.0.5", ipControl.IPAddress)
         Assert.Equal("127.0.0.5", sLastHost)
     End Sub
@@ -243,7 +243,7 @@ Public Class IPAddressTests
         TypeKeys("5")
         ClickMenu("Copy Address")
         Assert.Equal("127.0.0.5", Clipboard.GetText())
-        TypeKeys(Chr(8) & "7")
+        TypeKeys(Chr(Keys.Back) & "7")
         ClickMenu("Cut Address")
         Assert.Equal("127.0.0.7", Clipboard.GetText())
         Assert.Equal("0.0.0.0", ipControl.IPAddress)
@@ -281,7 +281,7 @@ Public Class IPAddressTests
     <Fact>
     Public Sub ResolveURLTakesEnterAndCancelLeavesTheAddress()
         ipControl.Reset()
-        ResolveFromURL("localhost", Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) SendChar(frmResolve.Controls("txtURL"), Chr(13)))
+        ResolveFromURL("localhost", Sub(ByVal frmResolve As Global.IPAddress.ResolveURL) SendChar(frmResolve.Controls("txtURL"), Chr(Keys.Enter)))
         Assert.Equal("127.0.0.1", ipControl.IPAddress)
 
         ipControl.Reset()
