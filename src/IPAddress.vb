@@ -88,9 +88,9 @@ Public Class IPAddress
 
     'Validate that a string value is an IPAddress
     Public Function IsIPAddress(ByVal IP As String) As Boolean
-        Dim str(3) As String
+        Dim sQuad(3) As String
 
-        Return IsIPAddress(IP, str, False)
+        Return IsIPAddress(IP, sQuad, False)
     End Function
 
     'Resets the ip address to nothing

@@ -15,13 +15,13 @@ Public Class ResolveURL
     End Sub
 
     Private Sub Resolve()
-        Dim myIP As New IPFromHost
+        Dim ipFind As New IPFromHost
         Dim sIP As String
 
         ' Handlers run before the form closes; the event fires for any text that resolves, and a
         ' name that does not resolve leaves the dialog open.
         Try
-            sIP = myIP.GetIP(txtURL.Text)
+            sIP = ipFind.GetIP(txtURL.Text)
         Catch
             Exit Sub
         End Try
